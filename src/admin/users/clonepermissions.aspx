@@ -1,4 +1,4 @@
-<%@ Page Language="VB" AutoEventWireup="false" CodeFile="~/admin/users/clonepermissions.aspx.vb" Inherits="admin_users_clonepermissions" ViewStateEncryptionMode="Always" %>
+<%@ Page Language="VB" AutoEventWireup="false" CodeBehind="~/admin/users/clonepermissions.aspx.vb" Inherits="admin_users_clonepermissions" ViewStateEncryptionMode="Always" %>
 
 <!DOCTYPE html>
 
