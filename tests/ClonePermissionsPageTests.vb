@@ -14,7 +14,7 @@ Public Class ClonePermissionsPageTests
     Private Const Site As String = "http://127.0.0.1:8642"
     Private Const PageUrl As String = Site & "/admin/users/clonepermissions.aspx"
     Private Shared ReadOnly DataFile As String = Path.GetFullPath(Path.Combine(AppContext.BaseDirectory, "../../../../src/App_Data/Passwordstate.xml"))
-    Private Shared ReadOnly InternalUsers As String() = {"Ada Admin (admin)", "John Smith (jsmith)", "Mary Jones (mjones)"}
+    Private Shared ReadOnly InternalUsers As String() = {"Ada Admin (admin)", "John Smith (jdoe)", "Mary Jones (mjones)"}
     Private ReadOnly original As String = File.ReadAllText(DataFile)
 
     Public Sub New()
@@ -23,16 +23,16 @@ Public Class ClonePermissionsPageTests
         data.Tables("Sites").Rows.Add(2, "Brisbane")
         data.Tables("Users").Rows.Add("mjones", "Mary", "Jones", 0)
         data.Tables("Users").Rows.Add("admin", "Ada", "Admin", 0)
-        data.Tables("Users").Rows.Add("jsmith", "John", "Smith", 0)
+        data.Tables("Users").Rows.Add("jdoe", "John", "Smith", 0)
         data.Tables("Users").Rows.Add("bwhite", "Bob", "White", 1)
         data.Tables("SecurityAdminRoles").Rows.Add("admin", "PS User Accounts")
-        data.Tables("SecurityAdminRoles").Rows.Add("jsmith", "PS Reports")
+        data.Tables("SecurityAdminRoles").Rows.Add("jdoe", "PS Reports")
         data.Tables("PasswordLists").Rows.Add(1, "Servers", False)
         data.Tables("PasswordLists").Rows.Add(2, "John's Passwords", True)
         data.Tables("PasswordLists").Rows.Add(3, "Network", False)
-        data.Tables("Permissions").Rows.Add(1, "jsmith", "M")
-        data.Tables("Permissions").Rows.Add(2, "jsmith", "A")
-        data.Tables("Permissions").Rows.Add(3, "jsmith", "A")
+        data.Tables("Permissions").Rows.Add(1, "jdoe", "M")
+        data.Tables("Permissions").Rows.Add(2, "jdoe", "A")
+        data.Tables("Permissions").Rows.Add(3, "jdoe", "A")
         data.Tables("Permissions").Rows.Add(3, "mjones", "V")
         data.WriteXml(DataFile, XmlWriteMode.WriteSchema)
     End Sub
@@ -53,7 +53,7 @@ Public Class ClonePermissionsPageTests
 
     <Fact>
     Public Sub UserWithoutTheRoleIsSentAway()
-        Dim page As New Browser("jsmith")
+        Dim page As New Browser("jdoe")
 
         Assert.Equal(HttpStatusCode.Found, page.Response.StatusCode)
         Assert.Equal("/error/nonsecurityadmin.aspx", page.Response.Headers.Location.OriginalString)
@@ -72,41 +72,28 @@ Public Class ClonePermissionsPageTests
         Assert.Equal({"Bob White (bwhite)"}, page.Options("DestinationUsers"))
     End Sub
 
-    <Fact>
-    Public Sub SourceFilterMatchesNamesAndUserIDsInAnyCase()
+    <Theory>
+    <InlineData("tbSourceUsers", "SourceUsers", "DestinationUsers", "rbtnClear")>
+    <InlineData("tbDestinationUsers", "DestinationUsers", "SourceUsers", "rbtnClear2")>
+    Public Sub FilterKeepsUsersWhoseNameOrIDHoldsTheText(box As String, list As String, otherList As String, clearButton As String)
         Dim page As New Browser("admin")
 
-        page.Fields("tbSourceUsers") = "SMI"
-        page.PostBack("tbSourceUsers")
-        Assert.Equal({"John Smith (jsmith)"}, page.Options("SourceUsers"))
-        Assert.Equal(InternalUsers, page.Options("DestinationUsers"))
+        ' First name, surname and user ID, in any case.
+        For Each example In {("MAR", "Mary Jones (mjones)"), ("smI", "John Smith (jdoe)"), ("JDo", "John Smith (jdoe)")}
+            page.Fields(box) = example.Item1
+            page.PostBack(box)
+            Assert.Equal({example.Item2}, page.Options(list))
+            Assert.Equal(InternalUsers, page.Options(otherList))
+        Next
 
-        page.Fields("tbSourceUsers") = "mJo"
-        page.PostBack("tbSourceUsers")
-        Assert.Equal({"Mary Jones (mjones)"}, page.Options("SourceUsers"))
-
-        page.Click("rbtnClear")
-        Assert.Equal("", page.Fields("tbSourceUsers"))
-        Assert.Equal(InternalUsers, page.Options("SourceUsers"))
-    End Sub
-
-    <Fact>
-    Public Sub DestinationFilterMatchesFirstNames()
-        Dim page As New Browser("admin")
-
-        page.Fields("tbDestinationUsers") = "ada"
-        page.PostBack("tbDestinationUsers")
-        Assert.Equal({"Ada Admin (admin)"}, page.Options("DestinationUsers"))
-        Assert.Equal(InternalUsers, page.Options("SourceUsers"))
-
-        page.Click("rbtnClear2")
-        Assert.Equal("", page.Fields("tbDestinationUsers"))
-        Assert.Equal(InternalUsers, page.Options("DestinationUsers"))
+        page.Click(clearButton)
+        Assert.Equal("", page.Fields(box))
+        Assert.Equal(InternalUsers, page.Options(list))
     End Sub
 
     <Theory>
-    <InlineData("True", "mjones", "jsmith")>
-    <InlineData("False", "jsmith", "mjones")>
+    <InlineData("True", "mjones", "jdoe")>
+    <InlineData("False", "jdoe", "mjones")>
     Public Sub CloneGivesTheDestinationTheSourcesPermissions(move As String, privateListOwner As String, other As String)
         Dim page As New Browser("admin")
 
@@ -114,7 +101,7 @@ Public Class ClonePermissionsPageTests
         page.PostBack("tbSourceUsers")
         page.Fields("tbDestinationUsers") = "jon"
         page.PostBack("tbDestinationUsers")
-        page.Fields("SourceUsers") = "jsmith"
+        page.Fields("SourceUsers") = "jdoe"
         page.Fields("DestinationUsers") = "mjones"
         page.Fields("MovePersonalPasswordLists") = move
         page.PostBack("CloneButton")
