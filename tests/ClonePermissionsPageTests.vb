@@ -59,6 +59,19 @@ Public Class ClonePermissionsPageTests
         Assert.Equal("/error/nonsecurityadmin.aspx", page.Response.Headers.Location.OriginalString)
         page.Open(Site & "/error/nonsecurityadmin.aspx")
         Assert.Contains("You are not a Security Administrator", page.Html)
+
+        ' Postbacks are checked too: an administrator whose role is taken away while the page is
+        ' open clones nothing.
+        Dim admin As New Browser("admin")
+        admin.Fields("SourceUsers") = "jdoe"
+        admin.Fields("DestinationUsers") = "mjones"
+        Dim data As DataSet = ReadData()
+        data.Tables("SecurityAdminRoles").Rows.RemoveAt(0)
+        data.WriteXml(DataFile, XmlWriteMode.WriteSchema)
+        admin.PostBack("CloneButton")
+
+        Assert.Equal("/error/nonsecurityadmin.aspx", admin.Response.Headers.Location.OriginalString)
+        Assert.Empty(Permissions(1, "mjones"))
     End Sub
 
     <Fact>

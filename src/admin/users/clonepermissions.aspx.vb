@@ -7,13 +7,14 @@ Partial Class admin_users_clonepermissions
     Inherits System.Web.UI.Page
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-        If Not Page.IsPostBack Then
-            Common.QuerySessionStatus(Page.Request.Url.AbsolutePath)
-            litHead.Text = Environment.NewLine & Common.ReturnCSSStyling()
+        Common.QuerySessionStatus(Page.Request.Url.AbsolutePath)
 
-            ' Redirect with True ends the response, so the site and user lists are never loaded
-            ' for non-administrators.
-            If Not SecurityAdmin.QueryIfSecurityAdminRole("PS User Accounts") Then Response.Redirect("/error/nonsecurityadmin.aspx", True)
+        ' Redirect with True ends the response, so for non-administrators the site and user lists
+        ' are never loaded and no postback event runs.
+        If Not SecurityAdmin.QueryIfSecurityAdminRole("PS User Accounts") Then Response.Redirect("/error/nonsecurityadmin.aspx", True)
+
+        If Not Page.IsPostBack Then
+            litHead.Text = Environment.NewLine & Common.ReturnCSSStyling()
 
             ' Sets the session timeout to 1440 minutes while this page is in use. BackButton_Click
             ' sets it back to 10.
