@@ -18,7 +18,7 @@ Partial Class admin_users_clonepermissions
 
             ' Sets the session timeout to 1440 minutes while this page is in use. BackButton_Click
             ' sets it back to 10.
-            Session.Timeout = CInt("1440")
+            Session.Timeout = 1440
             QuerySites()
             ' Must run after QuerySites because it reads Sites.SelectedValue.
             QueryUserAccounts()
@@ -54,7 +54,7 @@ Partial Class admin_users_clonepermissions
     End Sub
 
     Protected Sub BackButton_Click(sender As Object, e As EventArgs) Handles BackButton.Click
-        Session.Timeout = CInt("10")
+        Session.Timeout = 10
         Response.Redirect("default.aspx")
     End Sub
 
@@ -121,7 +121,7 @@ Partial Class admin_users_clonepermissions
 
         Dim script As String = "processComplete();"
 
-        ScriptManager.RegisterStartupScript(Me, Me.GetType, "RunJavascript", script.ToString, True)
+        ScriptManager.RegisterStartupScript(Me, Me.GetType, "RunJavascript", script, True)
     End Sub
 
 
