@@ -59,10 +59,7 @@ Partial Class admin_users_clonepermissions
     End Sub
 
     Public Sub QueryUserAccounts()
-        Dim userSearch As String = ""
-        Dim userUserSearch As String = ""
-
-        Dim userData As New DataTable
+        Dim userData As DataTable
 
         ' Clean list box on postback
         SourceUsers.Items.Clear()
