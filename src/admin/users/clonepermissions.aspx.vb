@@ -72,29 +72,29 @@ Partial Class admin_users_clonepermissions
         If userData.Rows.Count = 0 Then
         Else
             For Each row As DataRow In userData.Rows
-                Dim item As New RadListBoxItem(row("FirstName").ToString() + " " + row("Surname").ToString() + " (" + row("UserID").ToString() + ")", row("UserID").ToString())
-                item.ImageUrl = "~/images/useraccount_12x12.png"
+                Dim sourceItem As New RadListBoxItem(row("FirstName").ToString() + " " + row("Surname").ToString() + " (" + row("UserID").ToString() + ")", row("UserID").ToString())
+                sourceItem.ImageUrl = "~/images/useraccount_12x12.png"
 
                 If tbSourceUsers.Text = "" Then
-                    SourceUsers.Items.Add(item)
+                    SourceUsers.Items.Add(sourceItem)
                 Else
                     ' Case-insensitive substring match on first name, surname or user ID. For
                     ' example, "smi" matches surname "Smith".
                     If row("FirstName").ToString().ToLower().Contains(tbSourceUsers.Text.ToLower()) Or row("Surname").ToString().ToLower().Contains(tbSourceUsers.Text.ToLower()) Or row("UserID").ToString().ToLower().Contains(tbSourceUsers.Text.ToLower()) Then
-                        SourceUsers.Items.Add(item)
+                        SourceUsers.Items.Add(sourceItem)
                     End If
                 End If
 
                 ' A separate item is built for the destination list, and it is filtered by its own
                 ' text box, independent of the source filter.
-                Dim item3 As New RadListBoxItem(row("FirstName").ToString() + " " + row("Surname").ToString() + " (" + row("UserID").ToString() + ")", row("UserID").ToString())
-                item3.ImageUrl = "~/images/useraccount_12x12.png"
+                Dim destinationItem As New RadListBoxItem(row("FirstName").ToString() + " " + row("Surname").ToString() + " (" + row("UserID").ToString() + ")", row("UserID").ToString())
+                destinationItem.ImageUrl = "~/images/useraccount_12x12.png"
 
                 If tbDestinationUsers.Text = "" Then
-                    DestinationUsers.Items.Add(item3)
+                    DestinationUsers.Items.Add(destinationItem)
                 Else
                     If row("FirstName").ToString().ToLower().Contains(tbDestinationUsers.Text.ToLower()) Or row("Surname").ToString().ToLower().Contains(tbDestinationUsers.Text.ToLower()) Or row("UserID").ToString().ToLower().Contains(tbDestinationUsers.Text.ToLower()) Then
-                        DestinationUsers.Items.Add(item3)
+                        DestinationUsers.Items.Add(destinationItem)
                     End If
                 End If
             Next
